@@ -266,7 +266,8 @@ Partial Public Class MainForm
         Dim onepos As Integer
         Dim simpleoff As Integer
         Try
-            currenttext = TextBox1.Text
+            ' Typed line breaks can be LF alone (as under Mono); the parser reads CR LF.
+            currenttext = TextBox1.Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
             currentoff = CurrentOffset
             holdstring = ""
             ' setup the pointers and flags
@@ -298,6 +299,7 @@ Partial Public Class MainForm
                 ' Nothing To Do
             Else
                 MsgBox("No valid code in the box")
+                Exit Function
             End If
 
             ' its good so now remove it
