@@ -9,4 +9,27 @@ Public Class StartTests
             Assert.Equal("1 unknown code", main.Label3.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub OpeningAnotherFileByNameAddsGctAndListsThatFile()
+        MakeFolder(FourCodes)
+        WriteGct("other.gct", TagsInReplays)
+        Using main = OpenMain()
+            Answering(Sub() main.StartUp(-2), "other")
+            Assert.Equal("other.gct", main.globalname)
+            Assert.Equal("other.gct", main.Label1.Text)
+            Assert.Equal({"Tags in Replays"}, Items(main.ComboBox1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithoutPasswordAndPMBRFileALockedCodeHidesTheWholeBody()
+        MakeFolder(ReverseNameSort & "C2029CA800000021" & "0000000000000000")
+        Using main = OpenMain()
+            Assert.Equal({"Unknown Code"}, Items(main.ComboBox1))
+            Assert.Equal({"8"}, Items(main.ComboBox2))
+            Assert.Equal({"18"}, Items(main.ComboBox3))
+            Assert.False(File.Exists("PMBR"))
+        End Using
+    End Sub
 End Class
