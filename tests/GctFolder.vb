@@ -13,12 +13,12 @@ Module GctFolder
     Public Const TagsInReplays As String = "0404B14038A00000"
     Public Const FourCodes As String = ReverseNameSort & CssFix & TwoUnknownLines & TagsInReplays
 
-    ''' <summary>Makes a new temp folder the working folder and writes header, codes and footer into a file there.</summary>
-    Public Sub MakeFolder(codes As String, Optional name As String = "RSBE01.gct")
+    ''' <summary>Makes a new temp folder the working folder and writes header, codes and footer into its RSBE01.gct.</summary>
+    Public Sub MakeFolder(codes As String)
         Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
         Directory.SetCurrentDirectory(folder)
-        WriteGct(name, codes)
+        WriteGct("RSBE01.gct", codes)
     End Sub
 
     Public Sub WriteGct(name As String, codes As String)
