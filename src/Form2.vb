@@ -82,9 +82,9 @@ Partial Public Class Form2
         i = fileStream.Length
         fileStream.Close()
 
-        ' Reset when not appending and the file is empty or only one entry is exported; in
+        ' Reset when the file is empty, or when not appending and only one entry is exported; in
         ' all-entries mode a non-empty file is kept.
-        If Not add And (i = 0 Or Not F1.CheckBox1.Checked) Then
+        If i = 0 Or (Not add And Not F1.CheckBox1.Checked) Then
             fileStream = System.IO.File.Open(FileName, IO.FileMode.Open)
             fileStream.SetLength(0)
             fileStream.Close()

@@ -1272,8 +1272,8 @@ Partial Public Class MainForm
                             If ProjectM Then
                                 ComboBox1.Items.Add(DecryptString("No Waiting Screen"))
                                 ComboBox2.Items.Add(Hex(CurrentOffset))
-                                ComboBox3.Items.Add(Hex(c))
                                 c = 112
+                                ComboBox3.Items.Add(Hex(c))
                                 Return (CurrentOffset + c)
                             End If
                         Else
@@ -1293,9 +1293,12 @@ Partial Public Class MainForm
                             ComboBox1.Items.Add("Buffer scale = Handicap scale")
                             c = 7
                         End If
-                        ComboBox2.Items.Add(Hex(CurrentOffset))
-                        ComboBox3.Items.Add(Hex(c * 8))
-                        Return (CurrentOffset + c * 8)
+                        ' Without ProjectM the taunt variant is left to the unknown lines below.
+                        If c > 0 Then
+                            ComboBox2.Items.Add(Hex(CurrentOffset))
+                            ComboBox3.Items.Add(Hex(c * 8))
+                            Return (CurrentOffset + c * 8)
+                        End If
                     ElseIf bytes.Substring(0, 8) = "C28753FC" Then
                         ComboBox1.Items.Add("Shieldstun")
                         ComboBox2.Items.Add(Hex(CurrentOffset))
@@ -1560,7 +1563,7 @@ Partial Public Class MainForm
                             If c = 77 Then ComboBox1.Items.Add(DecryptString("Ru`hd!Ruqjjf" & ChrW(31) & "w0/1!*!KS" & ChrW(31) & "Q`hd!Rxhubi"))
                             If c = 74 Then ComboBox1.Items.Add(DecryptString("Ru`hd!Ruqjjf" & ChrW(31) & "w0/21" & ChrW(31) & "," & ChrW(31) & "MQ!Obff" & ChrW(31) & "Tvjsdg"))
                             If c = 69 Then ComboBox1.Items.Add(DecryptString(""))
-                            If c > 7 And c < 77 And (c <> 36 And c <> 74 And c <> 69) Then ComboBox1.Items.Add(DecryptString("Ru`hd!Ruqjjf" & ChrW(31) & "w0/>"))
+                            If c <> 7 And c <> 77 And (c <> 36 And c <> 74 And c <> 69) Then ComboBox1.Items.Add(DecryptString("Ru`hd!Ruqjjf" & ChrW(31) & "w0/>"))
                             If HexStringToNumber(ReadFromFile(CurrentOffset + ((c + 1) * 8), globalname, 8)) = -4437370802169446360 Then
                                 c = c + 41
                                 If ReadFromFile(CurrentOffset + ((c + 1) * 8), globalname, 8) = "C26B4B7800000008" Then c = c + 9

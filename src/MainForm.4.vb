@@ -86,7 +86,7 @@ Partial Public Class MainForm
         If id = 52 Then text = "Yellow Alloy"
         If id = 53 Then text = "Green Alloy"
         If id = 54 Then text = "Mario D"
-        If id > 62 Then text = "ID " & id
+        If id > 54 Then text = "ID " & id
 
         Return text
     End Function
@@ -134,29 +134,31 @@ Partial Public Class MainForm
     ByVal byteofdata() As Byte, Optional ByVal len As Integer = 8, _
     Optional ByVal filename As String = "")
         If filename = "" Then filename = globalname
-        Dim fsEmployeeFile As FileStream = File.Open(filename, FileMode.Open)
-        Dim difference(fsEmployeeFile.Length - offset - 1) As Byte
-        fsEmployeeFile.Seek(offset, SeekOrigin.Begin)
-        fsEmployeeFile.Read(difference, 0, fsEmployeeFile.Length - offset)
-        fsEmployeeFile.SetLength(fsEmployeeFile.Length + len)
-        fsEmployeeFile.Seek(offset, SeekOrigin.Begin)
-        fsEmployeeFile.Write(byteofdata, 0, len)
-        fsEmployeeFile.Seek(offset + len, SeekOrigin.Begin)
-        fsEmployeeFile.Write(difference, 0, fsEmployeeFile.Length - offset - len)
-        fsEmployeeFile.Close()
+        Using fsEmployeeFile As FileStream = File.Open(filename, FileMode.Open)
+            Dim difference(fsEmployeeFile.Length - offset - 1) As Byte
+            fsEmployeeFile.Seek(offset, SeekOrigin.Begin)
+            fsEmployeeFile.Read(difference, 0, fsEmployeeFile.Length - offset)
+            fsEmployeeFile.SetLength(fsEmployeeFile.Length + len)
+            fsEmployeeFile.Seek(offset, SeekOrigin.Begin)
+            fsEmployeeFile.Write(byteofdata, 0, len)
+            fsEmployeeFile.Seek(offset + len, SeekOrigin.Begin)
+            fsEmployeeFile.Write(difference, 0, fsEmployeeFile.Length - offset - len)
+            fsEmployeeFile.Close()
+        End Using
     End Function
 
     Public Function RemoveLine(ByVal offset As Integer, _
     Optional ByVal pos As Integer = 0, _
     Optional ByVal len As Integer = 8)
-        Dim fsEmployeeFile As FileStream = File.Open(globalname, FileMode.Open)
-        Dim difference(fsEmployeeFile.Length - offset - 1 - len * (pos + 1)) As Byte
-        fsEmployeeFile.Seek(offset + len * (pos + 1), SeekOrigin.Begin)
-        fsEmployeeFile.Read(difference, 0, fsEmployeeFile.Length - offset - len * (pos + 1))
-        fsEmployeeFile.SetLength(fsEmployeeFile.Length - len)
-        fsEmployeeFile.Seek(offset + len * pos, SeekOrigin.Begin)
-        fsEmployeeFile.Write(difference, 0, fsEmployeeFile.Length - offset - len * pos)
-        fsEmployeeFile.Close()
+        Using fsEmployeeFile As FileStream = File.Open(globalname, FileMode.Open)
+            Dim difference(fsEmployeeFile.Length - offset - 1 - len * (pos + 1)) As Byte
+            fsEmployeeFile.Seek(offset + len * (pos + 1), SeekOrigin.Begin)
+            fsEmployeeFile.Read(difference, 0, fsEmployeeFile.Length - offset - len * (pos + 1))
+            fsEmployeeFile.SetLength(fsEmployeeFile.Length - len)
+            fsEmployeeFile.Seek(offset + len * pos, SeekOrigin.Begin)
+            fsEmployeeFile.Write(difference, 0, fsEmployeeFile.Length - offset - len * pos)
+            fsEmployeeFile.Close()
+        End Using
 
     End Function
     ' Remove

@@ -285,8 +285,8 @@ Partial Public Class MainForm
             End If
         End While
         Me.Label1.Text = globalname
-        If (globalname.Substring(1, 1) = ":" Or globalname.Length > 12) Then
-            Me.Label1.Text = ".." & globalname.Substring(globalname.Length - 12)
+        If ((globalname.Length > 1 AndAlso globalname.Substring(1, 1) = ":") Or globalname.Length > 12) Then
+            Me.Label1.Text = ".." & globalname.Substring(Math.Max(0, globalname.Length - 12))
         End If
         ' Counters and lists are cleared first so a reload does not add to the previous results.
         Unknowns = 0

@@ -56,8 +56,11 @@ Public Class ExportImportTests
             main.CheckBox2.Checked = True
             Using window = Export(main)
                 window.Button1.PerformClick()
+                window.TextBox1.Text = "new"
+                window.Button1.PerformClick()
             End Using
             Assert.Equal(Header & CssFix & TagsInReplays & Footer, FileHex("Tags in Replays.gct"))
+            Assert.Equal(Header & TagsInReplays & Footer, FileHex("new.gct"))
         End Using
     End Sub
 

@@ -56,6 +56,19 @@ Public Class FindCodeTests
     End Sub
 
     <Fact>
+    Public Sub WithoutPasswordTheTauntBufferScaleIsLeftToTheUnknownLines()
+        MakeFolder("C285B78400000004" & "1111111111111111" & "2222222222222222" & "3333333333333333" & "4444444444444444" & TagsInReplays)
+        Using main As New MainForm
+            ' One step of the scan first, so that a scan that stands still fails here and does not hang.
+            Assert.Equal(16, main.FindCode())
+            main.Show()
+            Assert.Equal({"Unknown Code 1", "Tags in Replays"}, Items(main.ComboBox1))
+            Assert.Equal({"8", "30"}, Items(main.ComboBox2))
+            Assert.Equal({"28", "8"}, Items(main.ComboBox3))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReadFromFileGivesZeroPairsPastTheEnd()
         MakeFolder("")
         Using main = OpenMain()

@@ -10,14 +10,17 @@ Public Class StartTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub OpeningAnotherFileByNameAddsGctAndListsThatFile()
+    <Theory>
+    <InlineData("other", "other.gct", "other.gct")>
+    <InlineData("a", "a", "a")>
+    <InlineData("a:b", "a:b", "..a:b")>
+    Public Sub OpeningAnotherFileByNameAddsGctAndListsThatFile(answer As String, name As String, label As String)
         MakeFolder(FourCodes)
-        WriteGct("other.gct", TagsInReplays)
+        WriteGct(name, TagsInReplays)
         Using main = OpenMain()
-            Answering(Sub() main.StartUp(-2), "other")
-            Assert.Equal("other.gct", main.globalname)
-            Assert.Equal("other.gct", main.Label1.Text)
+            Answering(Sub() main.StartUp(-2), answer)
+            Assert.Equal(name, main.globalname)
+            Assert.Equal(label, main.Label1.Text)
             Assert.Equal({"Tags in Replays"}, Items(main.ComboBox1))
         End Using
     End Sub
