@@ -2,10 +2,6 @@ Imports System.IO
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     Public Function ShowCode()
         Dim dblength As Integer
         Dim len As Integer = Int32.Parse(ComboBox3.SelectedItem, System.Globalization.NumberStyles.HexNumber)

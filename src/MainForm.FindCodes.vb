@@ -1,4 +1,3 @@
-Imports Microsoft.Win32
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,4 @@
 Option Explicit On
-Imports System.IO
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
