@@ -27,7 +27,7 @@ Partial Public Class Form2
         End If
     End Sub
 
-    Function SuperCreateFile(Optional ByVal opt As Integer = 0)
+    Sub SuperCreateFile(Optional ByVal opt As Integer = 0)
         Dim FileName As Object
         Dim i As Integer = 0
         FileName = TextBox1.Text
@@ -53,9 +53,9 @@ Partial Public Class Form2
             F1.ComboBox1.SelectedIndex = i
             CreateFile(opt)
         Next
-    End Function
+    End Sub
 
-    Function CreateFile(Optional ByVal opt As Integer = 0)
+    Sub CreateFile(Optional ByVal opt As Integer = 0)
         Dim FileName As String = TextBox1.Text
         If opt = 0 Then FileName = FileName & ".gct"
         If opt <> 0 Then FileName = FileName & ".txt"
@@ -70,9 +70,9 @@ Partial Public Class Form2
         If opt = 0 Then WriteGCT(FileName, F1.CheckBox2.Checked)
         If opt = 1 Then WriteTXT(FileName, F1.CheckBox2.Checked)
 
-    End Function
+    End Sub
 
-    Function WriteGCT(ByVal FileName As String, Optional ByVal add As Boolean = False)
+    Sub WriteGCT(ByVal FileName As String, Optional ByVal add As Boolean = False)
         Dim tline As String = F1.ReadFromFile(Integer.Parse(F1.ComboBox2.SelectedItem, Globalization.NumberStyles.HexNumber), F1.globalname, Integer.Parse(F1.ComboBox3.SelectedItem, Globalization.NumberStyles.HexNumber))
         Dim bline() As Byte = F1.HexStringToByteArray(tline)
 
@@ -95,9 +95,9 @@ Partial Public Class Form2
 
         ' For a fresh 16-byte file i - 8 is 8, where the F000000000000000 line starts.
         F1.AddLine(i - 8, bline, bline.Length, FileName)
-    End Function
+    End Sub
 
-    Function WriteTXT(ByVal Filename As String, Optional ByVal add As Boolean = False)
+    Sub WriteTXT(ByVal Filename As String, Optional ByVal add As Boolean = False)
         If Not add And Not F1.CheckBox1.Checked Then
             Dim fileStream As System.IO.FileStream = System.IO.File.Open(Filename, IO.FileMode.Open)
             fileStream.SetLength(0)
@@ -106,7 +106,7 @@ Partial Public Class Form2
         Dim objWriter As New System.IO.StreamWriter(Filename, True)
         objWriter.WriteLine(F1.TextBox1.Text)
         objWriter.Close()
-    End Function
+    End Sub
 
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Falls back to the first entry so the default name is not taken from Nothing.

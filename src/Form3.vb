@@ -15,7 +15,7 @@ Partial Public Class Form3
         ImportFile()
     End Sub
 
-    Function ImportFile()
+    Sub ImportFile()
         Dim Size As Integer = 0
         Dim p1 As Integer
         Dim p2 As Integer
@@ -37,7 +37,7 @@ Partial Public Class Form3
         Catch ex As Exception
             MsgBox("Error importing from " & TextBox1.Text, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Error")
         End Try
-    End Function
+    End Sub
 
     Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If F1.ComboBox1.SelectedIndex = -1 Then F1.ComboBox1.SelectedIndex = 0

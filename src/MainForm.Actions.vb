@@ -2,7 +2,7 @@ Imports System.IO
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public Function ShowCode()
+    Public Sub ShowCode()
         Dim dblength As Integer
         Dim len As Integer = Int32.Parse(ComboBox3.SelectedItem, System.Globalization.NumberStyles.HexNumber)
 
@@ -24,7 +24,7 @@ Partial Public Class MainForm
         Loop
         Me.TextBox1.Text = Strings
 
-    End Function
+    End Sub
     Public Function CharCode(ByVal id As Integer) As String
         Dim text As String
         If id = 0 Then text = "Mario"
@@ -86,7 +86,7 @@ Partial Public Class MainForm
 
         Return text
     End Function
-    Public Function ForbiddenDetect()
+    Public Sub ForbiddenDetect()
         Try
             CurrentOffset = FileSize - 16
             CurrentSize = FileSize - 24
@@ -102,7 +102,7 @@ Partial Public Class MainForm
 
         End Try
 
-    End Function
+    End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
 
@@ -126,7 +126,7 @@ Partial Public Class MainForm
         StartUp(-2)
     End Sub
 
-    Public Function AddLine(ByVal offset As Integer, _
+    Public Sub AddLine(ByVal offset As Integer, _
     ByVal byteofdata() As Byte, Optional ByVal len As Integer = 8, _
     Optional ByVal filename As String = "")
         If filename = "" Then filename = globalname
@@ -141,9 +141,9 @@ Partial Public Class MainForm
             fsEmployeeFile.Write(difference, 0, fsEmployeeFile.Length - offset - len)
             fsEmployeeFile.Close()
         End Using
-    End Function
+    End Sub
 
-    Public Function RemoveLine(ByVal offset As Integer, _
+    Public Sub RemoveLine(ByVal offset As Integer, _
     Optional ByVal pos As Integer = 0, _
     Optional ByVal len As Integer = 8)
         Using fsEmployeeFile As FileStream = File.Open(globalname, FileMode.Open)
@@ -156,7 +156,7 @@ Partial Public Class MainForm
             fsEmployeeFile.Close()
         End Using
 
-    End Function
+    End Sub
     ' Remove
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         RemoveLine(Int32.Parse(ComboBox2.SelectedItem, Globalization.NumberStyles.HexNumber), 0, Int32.Parse(ComboBox3.SelectedItem, Globalization.NumberStyles.HexNumber))
@@ -252,7 +252,7 @@ Partial Public Class MainForm
     End Function
 
     ' Grab text from CodeEntryBox and add to file here
-    Public Function ConvertTextCodeToGCTData()
+    Public Sub ConvertTextCodeToGCTData()
         Dim linetwo As Boolean
 
         Dim currenttext As String
@@ -297,7 +297,7 @@ Partial Public Class MainForm
                 ' Nothing To Do
             Else
                 MsgBox("No valid code in the box")
-                Exit Function
+                Exit Sub
             End If
 
             ' its good so now remove it
@@ -391,7 +391,7 @@ Partial Public Class MainForm
             MsgBox("Text to GCT conversion failed")
         End Try
 
-    End Function
+    End Sub
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ConvertTextCodeToGCTData()
     End Sub

@@ -2,7 +2,7 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
 
-    Public Function WriteHexToFile(ByVal length As Integer, ByVal offset As Integer, ByVal entrynumber As Integer, Optional ByVal name As String = "noname", Optional ByVal num As Integer = 1) As String
+    Public Sub WriteHexToFile(ByVal length As Integer, ByVal offset As Integer, ByVal entrynumber As Integer, Optional ByVal name As String = "noname", Optional ByVal num As Integer = 1)
         Dim a As String
         If length = 2 Then a = ""
         If length = 4 Then a = "00"
@@ -10,15 +10,15 @@ Partial Public Class MainForm
         ' 4, entry 10 gives "000A".
         If entrynumber < 16 Then a = a & "0"
         WriteToFile(offset, HexStringToByteArray(a + Hex(entrynumber)), name, num)
-    End Function
+    End Sub
 
 
-    Public Function FindCodes()
+    Public Sub FindCodes()
         ' Find code Lengths
         While CurrentOffset < FileSize - 8
             CurrentOffset = FindCode()
             If CurrentSize > 0 And (NotFound = False Or CurrentSize = FileSize - 16) Then CurrentSize = 0
         End While
-    End Function
+    End Sub
 
 End Class

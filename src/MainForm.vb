@@ -240,7 +240,7 @@ Partial Public Class MainForm
         Formu2 = New Form2
         Formu3 = New Form3
     End Sub
-    Public Function StartUp(Optional ByVal flag As Integer = 0)
+    Public Sub StartUp(Optional ByVal flag As Integer = 0)
         Dim result As Object
         While flag <= 0
             If flag = 0 Then
@@ -312,7 +312,7 @@ Partial Public Class MainForm
         Else
             Label3.Text = ""
         End If
-    End Function
+    End Sub
     ''' <summary>
     ''' Any result above 1 means the file could be opened. FileSize is updated as a side effect.
     ''' </summary>
