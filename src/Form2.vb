@@ -13,7 +13,7 @@ Partial Public Class Form2
     Public F1 As New MainForm
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If F1.CheckBox1.Checked Then
-            SuperCreateFile(0)
+            CreateFileOfAll(0)
         Else
             CreateFile(0)
         End If
@@ -21,13 +21,13 @@ Partial Public Class Form2
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If F1.CheckBox1.Checked Then
-            SuperCreateFile(1)
+            CreateFileOfAll(1)
         Else
             CreateFile(1)
         End If
     End Sub
 
-    Sub SuperCreateFile(Optional ByVal opt As Integer = 0)
+    Sub CreateFileOfAll(Optional ByVal opt As Integer = 0)
         Dim FileName As Object
         Dim i As Integer = 0
         FileName = TextBox1.Text

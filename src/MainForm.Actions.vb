@@ -3,7 +3,7 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     Public Sub ShowCode()
-        Dim dblength As Integer
+        Dim offset As Integer
         Dim len As Integer = Int32.Parse(ComboBox3.SelectedItem, System.Globalization.NumberStyles.HexNumber)
 
         If len > 8 Then Label2.Text = len / 8 & " lines"
@@ -11,18 +11,18 @@ Partial Public Class MainForm
 
         Dim lenstart As Integer = len
 
-        dblength = Int32.Parse(ComboBox2.SelectedItem, System.Globalization.NumberStyles.HexNumber)
-        Dim Strings As String
-        Strings = ComboBox1.Text & vbNewLine
+        offset = Int32.Parse(ComboBox2.SelectedItem, System.Globalization.NumberStyles.HexNumber)
+        Dim text As String
+        text = ComboBox1.Text & vbNewLine
         Do Until len <= 0
-            Strings = Strings & ReadFromFile(dblength + lenstart - len, globalname, 4)
+            text = text & ReadFromFile(offset + lenstart - len, globalname, 4)
             len = len - 4
-            Strings = Strings & " " & ReadFromFile(dblength + lenstart - len, globalname, 4)
+            text = text & " " & ReadFromFile(offset + lenstart - len, globalname, 4)
             len = len - 4
-            Strings = Strings & vbNewLine
+            text = text & vbNewLine
 
         Loop
-        Me.TextBox1.Text = Strings
+        Me.TextBox1.Text = text
 
     End Sub
     Public Function CharCode(ByVal id As Integer) As String
@@ -130,30 +130,28 @@ Partial Public Class MainForm
     ByVal byteofdata() As Byte, Optional ByVal len As Integer = 8, _
     Optional ByVal filename As String = "")
         If filename = "" Then filename = globalname
-        Using fsEmployeeFile As FileStream = File.Open(filename, FileMode.Open)
-            Dim difference(fsEmployeeFile.Length - offset - 1) As Byte
-            fsEmployeeFile.Seek(offset, SeekOrigin.Begin)
-            fsEmployeeFile.Read(difference, 0, fsEmployeeFile.Length - offset)
-            fsEmployeeFile.SetLength(fsEmployeeFile.Length + len)
-            fsEmployeeFile.Seek(offset, SeekOrigin.Begin)
-            fsEmployeeFile.Write(byteofdata, 0, len)
-            fsEmployeeFile.Seek(offset + len, SeekOrigin.Begin)
-            fsEmployeeFile.Write(difference, 0, fsEmployeeFile.Length - offset - len)
-            fsEmployeeFile.Close()
+        Using stream As FileStream = File.Open(filename, FileMode.Open)
+            Dim difference(stream.Length - offset - 1) As Byte
+            stream.Seek(offset, SeekOrigin.Begin)
+            stream.Read(difference, 0, stream.Length - offset)
+            stream.SetLength(stream.Length + len)
+            stream.Seek(offset, SeekOrigin.Begin)
+            stream.Write(byteofdata, 0, len)
+            stream.Seek(offset + len, SeekOrigin.Begin)
+            stream.Write(difference, 0, stream.Length - offset - len)
         End Using
     End Sub
 
     Public Sub RemoveLine(ByVal offset As Integer, _
     Optional ByVal pos As Integer = 0, _
     Optional ByVal len As Integer = 8)
-        Using fsEmployeeFile As FileStream = File.Open(globalname, FileMode.Open)
-            Dim difference(fsEmployeeFile.Length - offset - 1 - len * (pos + 1)) As Byte
-            fsEmployeeFile.Seek(offset + len * (pos + 1), SeekOrigin.Begin)
-            fsEmployeeFile.Read(difference, 0, fsEmployeeFile.Length - offset - len * (pos + 1))
-            fsEmployeeFile.SetLength(fsEmployeeFile.Length - len)
-            fsEmployeeFile.Seek(offset + len * pos, SeekOrigin.Begin)
-            fsEmployeeFile.Write(difference, 0, fsEmployeeFile.Length - offset - len * pos)
-            fsEmployeeFile.Close()
+        Using stream As FileStream = File.Open(globalname, FileMode.Open)
+            Dim difference(stream.Length - offset - 1 - len * (pos + 1)) As Byte
+            stream.Seek(offset + len * (pos + 1), SeekOrigin.Begin)
+            stream.Read(difference, 0, stream.Length - offset - len * (pos + 1))
+            stream.SetLength(stream.Length - len)
+            stream.Seek(offset + len * pos, SeekOrigin.Begin)
+            stream.Write(difference, 0, stream.Length - offset - len * pos)
         End Using
 
     End Sub
@@ -173,26 +171,26 @@ Partial Public Class MainForm
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
-            Formu2.Close()
-            Formu2.F1 = Me
-            Formu2.Show()
+            ExportWindow.Close()
+            ExportWindow.F1 = Me
+            ExportWindow.Show()
         Catch ex As Exception
-            Formu2 = New Form2
-            Formu2.F1 = Me
-            Formu2.Show()
+            ExportWindow = New Form2
+            ExportWindow.F1 = Me
+            ExportWindow.Show()
         End Try
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
-            Formu3.Close()
-            Formu3.F1 = Me
-            Formu3.Show()
+            ImportWindow.Close()
+            ImportWindow.F1 = Me
+            ImportWindow.Show()
 
         Catch ex As Exception
-            Formu3 = New Form3
-            Formu3.F1 = Me
-            Formu3.Show()
+            ImportWindow = New Form3
+            ImportWindow.F1 = Me
+            ImportWindow.Show()
 
         End Try
 
@@ -220,35 +218,35 @@ Partial Public Class MainForm
         StartUp(0)
     End Sub
 
-    Public Function HexStringToNumber(ByVal imputstring As String) As Long
+    Public Function HexStringToNumber(ByVal inputString As String) As Long
 
-        HexStringToNumber = Int64.Parse(imputstring, System.Globalization.NumberStyles.HexNumber)
+        HexStringToNumber = Int64.Parse(inputString, System.Globalization.NumberStyles.HexNumber)
     End Function
-    Public Function DecryptString(ByVal ImputString As String) As String
+    Public Function DecryptString(ByVal inputString As String) As String
 
         Dim co1 As Integer
         Dim outputstring As String = ""
-        For co1 = 0 To ImputString.Length - 1
-            outputstring = outputstring & Chr(Asc(ImputString.Substring(co1, 1)) + 1)
+        For co1 = 0 To inputString.Length - 1
+            outputstring = outputstring & Chr(Asc(inputString.Substring(co1, 1)) + 1)
             co1 = co1 + 1
-            If co1 < ImputString.Length Then
-                outputstring = outputstring & Chr(Asc(ImputString.Substring(co1, 1)) - 1)
+            If co1 < inputString.Length Then
+                outputstring = outputstring & Chr(Asc(inputString.Substring(co1, 1)) - 1)
             End If
         Next
         Return outputstring
     End Function
-    Public Function EncryptString(ByVal ImputString As String) As String
+    Public Function EncryptString(ByVal inputString As String) As String
 
         Dim co1 As Integer
         Dim outputstring As String = ""
-        For co1 = 0 To ImputString.Length - 1
-            outputstring = outputstring & Chr(Asc(ImputString.Substring(co1, 1)) - 1)
+        For co1 = 0 To inputString.Length - 1
+            outputstring = outputstring & Chr(Asc(inputString.Substring(co1, 1)) - 1)
             co1 = co1 + 1
-            If co1 < ImputString.Length Then
-                outputstring = outputstring & Chr(Asc(ImputString.Substring(co1, 1)) + 1)
+            If co1 < inputString.Length Then
+                outputstring = outputstring & Chr(Asc(inputString.Substring(co1, 1)) + 1)
             End If
         Next
-        Return outputstring & "(" & ImputString & ")"
+        Return outputstring & "(" & inputString & ")"
     End Function
 
     ' Grab text from CodeEntryBox and add to file here

@@ -1470,10 +1470,9 @@ Partial Public Class MainForm
                         ComboBox3.Items.Add(Hex(88))
                         Return (CurrentOffset + 88)
                     ElseIf bytes.Substring(0, 16) = "C285892800000003" Then
-                        Dim StageText As String = CharCode(CInt(HexStringToNumber(bytes.Substring(22, 2))))
-                        Dim bytei As String = ReadFromFile(CurrentOffset + 19, globalname, 1)
-                        bytei = CharCode(CInt(HexStringToNumber(bytei)))
-                        ComboBox1.Items.Add(StageText & " has " & bytei & "'s IC-Constant")
+                        Dim CharText As String = CharCode(CInt(HexStringToNumber(bytes.Substring(22, 2))))
+                        Dim OtherCharText As String = CharCode(CInt(HexStringToNumber(ReadFromFile(CurrentOffset + 19, globalname, 1))))
+                        ComboBox1.Items.Add(CharText & " has " & OtherCharText & "'s IC-Constant")
                         ComboBox2.Items.Add(Hex(CurrentOffset))
                         ComboBox3.Items.Add(Hex(32))
                         Return (CurrentOffset + 32)

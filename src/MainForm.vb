@@ -9,8 +9,8 @@ Partial Public Class MainForm
     Private ProjectM As Boolean = False
     Private WrongPass As Boolean = False
     Private Unknowns As Integer = 0
-    Private Formu2 As Form2
-    Private Formu3 As Form3
+    Private ExportWindow As Form2
+    Private ImportWindow As Form3
 
 #Region " Windows Form Designer generated code "
 
@@ -237,8 +237,8 @@ Partial Public Class MainForm
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         StartUp()
         ' Form2 and Form3 are created only after the file has been opened and listed.
-        Formu2 = New Form2
-        Formu3 = New Form3
+        ExportWindow = New Form2
+        ImportWindow = New Form3
     End Sub
     Public Sub StartUp(Optional ByVal flag As Integer = 0)
         Dim result As Object
@@ -360,11 +360,11 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Pads to two digits, so 10 gives "0A" and 171 gives "AB".
     ''' </summary>
-    Public Function mstring(ByVal bytes As Byte) As String
-        If bytes < 16 Then
-            mstring = "0"
+    Public Function ByteToHex(ByVal value As Byte) As String
+        If value < 16 Then
+            ByteToHex = "0"
         End If
-        mstring += Hex(bytes)
+        ByteToHex += Hex(value)
     End Function
     ''' <summary>
     ''' Returns uppercase hex, two characters per byte, so 5 bytes give 10 characters.
@@ -381,7 +381,7 @@ Partial Public Class MainForm
         fs.Read(readmem, 0, num) ' read in the date
 
         For I = 1 To num
-            ReadFromFile += mstring(readmem(I - 1))
+            ReadFromFile += ByteToHex(readmem(I - 1))
         Next
         If Name = "noname" Then
         Else
@@ -400,7 +400,7 @@ Partial Public Class MainForm
         fs.Write(writemem, 0, num) ' write to the file
         Dim it As Integer
         For it = 0 To num - 1
-            WriteToFile += mstring(writemem(it))
+            WriteToFile += ByteToHex(writemem(it))
         Next
         fs.Close()
     End Function
