@@ -28,7 +28,7 @@ Partial Public Class Form2
     End Sub
 
     Sub CreateFileOfAll(Optional ByVal opt As Integer = 0)
-        Dim FileName As Object
+        Dim FileName As String
         Dim i As Integer = 0
         FileName = TextBox1.Text
         If opt = 0 Then FileName += ".gct"
@@ -43,8 +43,8 @@ Partial Public Class Form2
             fileStream.Close()
 
             If opt = 0 Then
-                F1.WriteToFile(0, F1.HexStringToByteArray("00D0C0DE00D0C0DE"), FileName, 8)
-                F1.WriteToFile(8, F1.HexStringToByteArray("F000000000000000"), FileName, 8)
+                F1.WriteToFile(0, MainForm.HexStringToByteArray("00D0C0DE00D0C0DE"), FileName, 8)
+                F1.WriteToFile(8, MainForm.HexStringToByteArray("F000000000000000"), FileName, 8)
             End If
         End If
 
@@ -60,11 +60,9 @@ Partial Public Class Form2
         If opt = 0 Then FileName = FileName & ".gct"
         If opt <> 0 Then FileName = FileName & ".txt"
 
-        Dim fileStream As System.IO.FileStream
         ' Append mode only makes sure the file exists, so the later FileMode.Open calls do not
         ' fail.
-        If opt = 0 Then fileStream = System.IO.File.Open(FileName, IO.FileMode.Append)
-        If opt = 1 Then fileStream = System.IO.File.Open(FileName, IO.FileMode.Append)
+        Dim fileStream As System.IO.FileStream = System.IO.File.Open(FileName, IO.FileMode.Append)
         fileStream.Close()
 
         If opt = 0 Then WriteGCT(FileName, F1.CheckBox2.Checked)
@@ -74,7 +72,7 @@ Partial Public Class Form2
 
     Sub WriteGCT(ByVal FileName As String, Optional ByVal add As Boolean = False)
         Dim tline As String = F1.ReadFromFile(Integer.Parse(F1.ComboBox2.SelectedItem, Globalization.NumberStyles.HexNumber), F1.globalname, Integer.Parse(F1.ComboBox3.SelectedItem, Globalization.NumberStyles.HexNumber))
-        Dim bline() As Byte = F1.HexStringToByteArray(tline)
+        Dim bline() As Byte = MainForm.HexStringToByteArray(tline)
 
         Dim i As Integer = 0
         Dim fileStream As System.IO.FileStream
@@ -88,8 +86,8 @@ Partial Public Class Form2
             fileStream = System.IO.File.Open(FileName, IO.FileMode.Open)
             fileStream.SetLength(0)
             fileStream.Close()
-            F1.WriteToFile(0, F1.HexStringToByteArray("00D0C0DE00D0C0DE"), FileName, 8)
-            F1.WriteToFile(8, F1.HexStringToByteArray("F000000000000000"), FileName, 8)
+            F1.WriteToFile(0, MainForm.HexStringToByteArray("00D0C0DE00D0C0DE"), FileName, 8)
+            F1.WriteToFile(8, MainForm.HexStringToByteArray("F000000000000000"), FileName, 8)
             i = 16
         End If
 

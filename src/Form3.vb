@@ -26,7 +26,7 @@ Partial Public Class Form3
             Size = fileStream.Length - 16
             fileStream.Close()
 
-            line = F1.HexStringToByteArray(F1.ReadFromFile(8, TextBox1.Text, Size))
+            line = MainForm.HexStringToByteArray(F1.ReadFromFile(8, TextBox1.Text, Size))
 
             p1 = Integer.Parse(F1.ComboBox2.SelectedItem, Globalization.NumberStyles.HexNumber)
             p2 = Integer.Parse(F1.ComboBox3.SelectedItem, Globalization.NumberStyles.HexNumber)

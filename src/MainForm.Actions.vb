@@ -259,7 +259,6 @@ Partial Public Class MainForm
         Dim holdstring As String
         Dim currentpos As Integer
 
-        Dim onepos As Integer
         Dim simpleoff As Integer
         Try
             ' Typed line breaks can be LF alone (as under Mono); the parser reads CR LF.
@@ -268,7 +267,6 @@ Partial Public Class MainForm
             holdstring = ""
             ' setup the pointers and flags
             currentpos = 0
-            onepos = 0
 
             ' seek to the code
 
@@ -336,9 +334,6 @@ Partial Public Class MainForm
                 currentpos = currentpos + 20
             End If
 
-
-            onepos = onepos + 1
-
             Do Until currentpos >= currenttext.Length
 
 
@@ -370,7 +365,6 @@ Partial Public Class MainForm
                     currentoff = currentoff + 8
                     currentpos = currentpos + 18
                 End If
-                onepos = onepos + 1
             Loop
             Dim pos As Integer = Me.ComboBox1.SelectedIndex
 

@@ -154,8 +154,7 @@ Partial Public Class MainForm
                     ComboBox1.Items.Add("Custom SSS")
                     While Not ReadFromFile(CurrentOffset + c, globalname, 4) = "06407AAC" : c += 8 : End While
                     ComboBox2.Items.Add(Hex(CurrentOffset))
-                    Dim d As Integer = 7
-                    c += Int32.Parse(ReadFromFile(CurrentOffset + c + d, globalname, 1), System.Globalization.NumberStyles.HexNumber)
+                    c += Int32.Parse(ReadFromFile(CurrentOffset + c + 7, globalname, 1), System.Globalization.NumberStyles.HexNumber)
                     If c Mod 8 <> 0 Then c += 8 - c Mod 8
                     ComboBox3.Items.Add(Hex(c + 8))
                     Return (CurrentOffset + c + 8)
@@ -935,14 +934,7 @@ Partial Public Class MainForm
                     End If
                 ElseIf HexStringToNumber(bytes.Substring(0, 8)) = 71652448 Then
                     Dim c As Integer = 0
-                    Dim conditionMet As Boolean = False
-                    While Not conditionMet
-                        If ReadFromFile(CurrentOffset + c * 8, globalname, 4).Substring(0, 5) = "04455" Then
-                            c += 1
-                        Else
-                            conditionMet = True
-                        End If
-                    End While
+                    While ReadFromFile(CurrentOffset + c * 8, globalname, 4).Substring(0, 5) = "04455" : c += 1 : End While
                     If bytes.Substring(8, 8) = "80455334" Then
                         ComboBox1.Items.Add("All Roster has Costume Offset FIX")
                     Else
@@ -953,14 +945,7 @@ Partial Public Class MainForm
                     Return (CurrentOffset + c * 8)
                 ElseIf HexStringToNumber(bytes.Substring(0, 8)) = 71655808 Then
                     Dim c As Integer = 0
-                    Dim conditionMet As Boolean = False
-                    While Not conditionMet
-                        If ReadFromFile(CurrentOffset + c * 8, globalname, 4).Substring(0, 5) = "04456" Then
-                            c += 1
-                        Else
-                            conditionMet = True
-                        End If
-                    End While
+                    While ReadFromFile(CurrentOffset + c * 8, globalname, 4).Substring(0, 5) = "04456" : c += 1 : End While
                     If bytes.Substring(8, 8) = "80456054" Then
                         ComboBox1.Items.Add("All Roster has Costume Offset FIX (PAL)")
                     Else
@@ -2052,7 +2037,7 @@ Partial Public Class MainForm
         If bytes.Substring(0, 24) = "E000000080008000225683EC" Or bytes.Substring(0, 8) = "225683EC" Then
             Dim c As Integer = 8
             While Not ReadFromFile(CurrentOffset + c, globalname, 8) = "E000000080008000" : c += 8 : End While
-            If c / 8 = 112.0R Then ComboBox1.Items.Add("File Patch Code 3.5.1 (PAL)") Else ComboBox1.Items.Add("File Patch Code (PAL)")
+            If c / 8 = 112 Then ComboBox1.Items.Add("File Patch Code 3.5.1 (PAL)") Else ComboBox1.Items.Add("File Patch Code (PAL)")
             ComboBox2.Items.Add(Hex(CurrentOffset))
             ComboBox3.Items.Add(Hex(c + 8))
             Return (CurrentOffset + c + 8)
@@ -2069,13 +2054,13 @@ Partial Public Class MainForm
                 Return (CurrentOffset + c + 8)
             ElseIf bytes.Substring(0, 32) = "8000000090180B488000000190180BF8" Then
                 Dim cc As Integer = 0
-                Dim c As Object = "00000000000000000000000000000000000000000000000000000000000000000000000000000000"
+                Dim c As String = "00000000000000000000000000000000000000000000000000000000000000000000000000000000"
                 Dim c2 As Integer = 0
                 If FileSize > CurrentOffset + 32 Then
-                    While Not (c.Substring(0, 16) = "E000000080008000" And c.substring(48, 16) = "6200000000000000" And Not c.substring(64, 16) = "8000000090180B48")
+                    While Not (c.Substring(0, 16) = "E000000080008000" And c.Substring(48, 16) = "6200000000000000" And Not c.Substring(64, 16) = "8000000090180B48")
                         c = ReadFromFile(CurrentOffset + cc, globalname, 40)
                         cc += 8
-                        If c.Substring(0, 16) = "E000000080008000" And c.substring(48, 16) = "6200000000000000" Then c2 += 1
+                        If c.Substring(0, 16) = "E000000080008000" And c.Substring(48, 16) = "6200000000000000" Then c2 += 1
                     End While
                 Else
                     If CurrentSize = 0 Then
@@ -2098,7 +2083,6 @@ Partial Public Class MainForm
                             ComboBox3.Items.Add(Hex(CurrentSize + 8))
                         End If
                     End If
-                    cc = -16
                     CurrentSize += 8
                     NotFound = True
                     Return (CurrentOffset + 8)

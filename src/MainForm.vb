@@ -241,7 +241,7 @@ Partial Public Class MainForm
         ImportWindow = New Form3
     End Sub
     Public Sub StartUp(Optional ByVal flag As Integer = 0)
-        Dim result As Object
+        Dim result As MsgBoxResult
         While flag <= 0
             If flag = 0 Then
                 flag = Me.TryToOpen(globalname)
@@ -405,7 +405,7 @@ Partial Public Class MainForm
         fs.Close()
     End Function
 
-    Public Shared Function HexStringToByteArray(ByRef strInput As String) As Byte()
+    Public Shared Function HexStringToByteArray(ByVal strInput As String) As Byte()
         Dim intHexValue(0 To 1) As Integer
         Dim intCounterB, intCounterC As Integer
         ' The input must hold only hex digits, in either case, two per byte, and have an even
@@ -416,14 +416,14 @@ Partial Public Class MainForm
             For intCounterC = 0 To 1
                 intHexValue(intCounterC) = Asc(strInput.Chars(intCounterB * 2 + intCounterC))
                 Select Case intHexValue(intCounterC)
-                    Case CInt(Asc("0")) To CInt(Asc("9"))
-                        intHexValue(intCounterC) -= CInt(Asc("0"))
-                    Case CInt(Asc("A")) To CInt(Asc("F"))
+                    Case Asc("0") To Asc("9")
+                        intHexValue(intCounterC) -= Asc("0")
+                    Case Asc("A") To Asc("F")
                         ' Subtracting (Asc("A") - 10) maps "A" to 10 and "F" to 15, so "1F"
                         ' becomes 1 * 16 + 15 = 31.
-                        intHexValue(intCounterC) -= CInt(Asc("A")) - 10
-                    Case CInt(Asc("a")) To CInt(Asc("f"))
-                        intHexValue(intCounterC) -= CInt(Asc("a")) - 10
+                        intHexValue(intCounterC) -= Asc("A") - 10
+                    Case Asc("a") To Asc("f")
+                        intHexValue(intCounterC) -= Asc("a") - 10
                 End Select
             Next intCounterC
             HexStringToByteArray.SetValue(CByte(intHexValue(0) * 16 + intHexValue(1)), intCounterB)
