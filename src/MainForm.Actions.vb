@@ -249,7 +249,7 @@ Partial Public Class MainForm
         Return outputstring & "(" & inputString & ")"
     End Function
 
-    ' Grab text from CodeEntryBox and add to file here
+    ' Grab text from the text box and add to file here
     Public Sub ConvertTextCodeToGCTData()
         Dim linetwo As Boolean
 

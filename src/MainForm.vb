@@ -378,7 +378,7 @@ Partial Public Class MainForm
         fs.Seek(offset, IO.SeekOrigin.Begin)
 
         ' If fewer than num bytes remain, the unread slots stay zero and come back as "00" pairs.
-        fs.Read(readmem, 0, num) ' read in the date
+        fs.Read(readmem, 0, num) ' read in the data
 
         For I = 1 To num
             ReadFromFile += ByteToHex(readmem(I - 1))
